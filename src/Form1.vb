@@ -766,7 +766,7 @@ Public Class Form1
 			prefix = "Attachment"
 		End If
 
-		temp = InStrRev(instfile, "\")
+		temp = InStrRev(instfile, Path.DirectorySeparatorChar)
 
 		instfile = Microsoft.VisualBasic.Right(instfile, Len(instfile) - temp)
 		substr = cbofile.Text
@@ -1126,12 +1126,12 @@ Public Class Form1
                             End If
 
                             If x = arrx1.GetUpperBound(0) Then
-                                If InStr(nn1, Chr(34)) Then
+                                If InStr(nn1, startdelim) Then
                                     nn1 = Replace(nn1, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn1 & startdelim
                             Else
-                                If InStr(nn1, Chr(34)) Then
+                                If InStr(nn1, startdelim) Then
                                     nn1 = Replace(nn1, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn1 & startdelim & delim
@@ -1173,12 +1173,12 @@ Public Class Form1
 
 
                             If x = arrx1.GetUpperBound(0) Then
-                                If InStr(nn, Chr(34)) Then
+                                If InStr(nn, startdelim) Then
                                     nn = Replace(nn, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn & startdelim
                             Else
-                                If InStr(nn, Chr(34)) Then
+                                If InStr(nn, startdelim) Then
                                     nn = Replace(nn, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn & startdelim & delim
@@ -1217,12 +1217,12 @@ Public Class Form1
 
 
                             If x = arrx1.GetUpperBound(0) Then
-                                If InStr(nn1, Chr(34)) Then
+                                If InStr(nn1, startdelim) Then
                                     nn1 = Replace(nn1, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn1 & startdelim
                             Else
-                                If InStr(nn1, Chr(34)) Then
+                                If InStr(nn1, startdelim) Then
                                     nn1 = Replace(nn1, startdelim, "")
                                 End If
                                 str21 &= startdelim & nn1 & startdelim & delim
@@ -1334,6 +1334,10 @@ Public Class Form1
 				.InitialDirectory = "c:\"
 
 				If .ShowDialog = Windows.Forms.DialogResult.OK Then
+					counter = 0
+					counter1 = 0
+					counter2 = 0
+					StatusBar.progressBar.Value = 0
 					If .FileName <> "" Then
 						cbofile.Text = .FileName
 						somefile = cbofile.Text
