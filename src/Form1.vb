@@ -99,11 +99,6 @@ Public Class Form1
 				.InitialDirectory = "c:\"
 
 				If .ShowDialog = Windows.Forms.DialogResult.OK Then
-					' A new file reloads the list and drops every inserted field, so the insert
-					' counters start again at 0.
-					counter = 0
-					counter1 = 0
-					counter2 = 0
 					StatusBar.progressBar.Value = 0
 					If .FileName <> "" Then
 						cbofile.Text = .FileName
@@ -121,6 +116,11 @@ Public Class Form1
 			If somearray Is Nothing Then
 				Return
 			End If
+			' A new file reloads the list and drops every inserted field, so the insert
+			' counters start again at 0.
+			counter = 0
+			counter1 = 0
+			counter2 = 0
 
 			'Add data to listview
 			filllistview(somearray)
@@ -770,7 +770,7 @@ Public Class Form1
 
 		instfile = Microsoft.VisualBasic.Right(instfile, Len(instfile) - temp)
 		substr = cbofile.Text
-		ms = Microsoft.VisualBasic.Left(substr, temp - 1)
+		ms = Microsoft.VisualBasic.Left(substr, Math.Max(temp - 1, 0))
 
 		Dim strppid, str2, str21, strattid, BeginRange, EndRange, BeginAttach, EndAttach, BeginAction As String
 		Dim strparent, parentnum As String
@@ -871,7 +871,7 @@ Public Class Form1
                 For c = 1 To UBound(the_array1, 1)
                     str2 = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
                     strattid = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
-                    strppid = the_array1(c, CInt(BeginAttach))
+                    strppid = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
                     BeginAction = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                     ' A standalone document has a Bates range equal to its attachment range, or
                     ' has no attachment range at all. It gets empty P and C columns.
@@ -947,7 +947,7 @@ Public Class Form1
                                 nn &= ";" & strreplace
                             End If
 
-                            ll = the_array1(c, CInt(EndRange))
+                            ll = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
 
                         Loop Until (ll = myend)
                         ' c goes back to the parent row so that the outer loop still visits and
@@ -1102,7 +1102,7 @@ Public Class Form1
                 For c = 1 To UBound(the_array1, 1)
                     str2 = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
                     strattid = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
-                    strppid = the_array1(c, CInt(BeginAttach))
+                    strppid = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
                     BeginAction = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                     ' Standalone rows get an empty F0 column.
                     If (str2 = strppid And strattid = BeginAction) Or (strppid = "" And BeginAction = "") Then
@@ -1334,9 +1334,6 @@ Public Class Form1
 				.InitialDirectory = "c:\"
 
 				If .ShowDialog = Windows.Forms.DialogResult.OK Then
-					counter = 0
-					counter1 = 0
-					counter2 = 0
 					StatusBar.progressBar.Value = 0
 					If .FileName <> "" Then
 						cbofile.Text = .FileName
@@ -1352,6 +1349,9 @@ Public Class Form1
 			If somearray Is Nothing Then
 				Return
 			End If
+			counter = 0
+			counter1 = 0
+			counter2 = 0
 
 			'Add data to listview
 			filllistview(somearray)

@@ -200,14 +200,36 @@ Public Class Form1Tests
 	End Sub
 
 	<Fact>
-	Public Sub CreateFile_AsksForTheUntaggedRangeAndTheParentIdField()
+	Public Sub CreateFile_AsksForTheFileTheUntaggedRangeAndTheParentIdField()
+		Click("Button1", "OK")
 		Click("btnchoose", WriteLoadFile(True) & "|Open")
 		Tag(0, "Begin Bates")
 		Click("Button1", "OK")
 		PrepareRanges(True)
 		Control("RadioButton2").Checked = True
 		Click("Button1", "OK")
-		Assert.Equal({"Please identify all bates ranges.", "You must identify the Parentid field"}, seen)
+		Assert.Equal({"Invalid data entered!", "Please identify all bates ranges.", "You must identify the Parentid field"}, seen)
+	End Sub
+
+	<Fact>
+	Public Sub CreateFile_ReadsRangesInTheFirstAndLastColumns()
+		Dim name As String = Path.Combine(dataDir, "moved.dat")
+		File.WriteAllText(name, String.Join(vbCrLf, From r In {Header}.Concat(Records) Select Line(True, r(2), r(3), r(4), r(0), r(1))) & vbCrLf)
+		Click("btnchoose", name & "|Open")
+		Tag(3, "Begin Bates")
+		Tag(4, "End Bates")
+		Tag(0, "Begin Attachment")
+		Tag(1, "End Attachment")
+		Insert("Button2", 2, "Parent")
+		Insert("Button6", 3, "Child")
+		Click("Button1")
+		Assert.Equal(New String() { _
+			Line(True, "BegAttach", "EndAttach", "Parent", "Child", "DocId", "BegDoc", "EndDoc"), _
+			Line(True, "ABC001", "ABC005", "", "ABC003;ABC005", "D1", "ABC001", "ABC002"), _
+			Line(True, "ABC001", "ABC005", "ABC001", "", "D2", "ABC003", "ABC004"), _
+			Line(True, "ABC001", "ABC005", "ABC001", "", "D3", "ABC005", "ABC005"), _
+			Line(True, "ABC006", "ABC006", "", "", "D4", "ABC006", "ABC006"), _
+			Line(True, "", "", "", "", "D5", "ABC007", "ABC008")}, File.ReadAllLines("Parent - Childmoved.dat"))
 	End Sub
 
 	<Fact>
