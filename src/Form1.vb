@@ -654,10 +654,7 @@ Public Class Form1
 
 
 		Dim hh As String
-		Dim maxtcell As Long
-
-		Dim i As Long
-		Dim BeginBates, EndBates, BeginAction, EndAction As String
+		Dim BeginBates, EndBates, BeginAttachment, EndAttachment As String
 		Dim item As ListViewItem
 		Dim col As ListViewItem.ListViewSubItem
 
@@ -665,33 +662,30 @@ Public Class Form1
 			For Each col In item.SubItems
 				hh = item.SubItems(2).Text
 				If hh = "Begin Bates" Then
-					EndBates = item.SubItems(1).Text
-				End If
-
-				If hh = "End Bates" Then
 					BeginBates = item.SubItems(1).Text
 				End If
 
+				If hh = "End Bates" Then
+					EndBates = item.SubItems(1).Text
+				End If
+
 				If hh = "Begin Attachment" Then
-					EndAction = item.SubItems(1).Text
+					BeginAttachment = item.SubItems(1).Text
 				End If
 
 				If hh = "End Attachment" Then
-					BeginAction = item.SubItems(1).Text
+					EndAttachment = item.SubItems(1).Text
 				End If
 			Next col
 		Next item
-		Return EndBates & "," & BeginBates & "," & EndAction & "," & BeginAction
+		Return BeginBates & "," & EndBates & "," & BeginAttachment & "," & EndAttachment
 
 	End Function
 	Private Function getcompvalues1()
 
 
 		Dim hh As String
-		Dim maxtcell As Long
-
-		Dim i As Long
-		Dim BeginBates, EndBates, BeginAction, EndAction As String
+		Dim BeginBates, EndBates As String
 		Dim item As ListViewItem
 		Dim col As ListViewItem.ListViewSubItem
 
