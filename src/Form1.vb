@@ -766,7 +766,7 @@ Public Class Form1
 		substr = cbofile.Text
 		ms = Microsoft.VisualBasic.Left(substr, Math.Max(temp - 1, 0))
 
-		Dim strppid, str2, str21, strattid, BeginRange, EndRange, BeginAttach, EndAttach, BeginAction As String
+		Dim strbegattach, strbegbates, str21, strendbates, BeginRange, EndRange, BeginAttach, EndAttach, strendattach As String
 		Dim strparent, parentnum As String
 		Dim c, col1, col2, c1, c2, x As Long, arrx1()
 
@@ -863,13 +863,13 @@ Public Class Form1
                 ' when the prefixes match and the numbers are zero-padded to the same width:
                 ' "ABC10" sorts before "ABC9".
                 For c = 1 To UBound(the_array1, 1)
-                    str2 = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
-                    strattid = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
-                    strppid = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
-                    BeginAction = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
+                    strbegbates = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
+                    strendbates = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
+                    strbegattach = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
+                    strendattach = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                     ' A standalone document has a Bates range equal to its attachment range, or
                     ' has no attachment range at all. It gets empty P and C columns.
-                    If (str2 = strppid And strattid = BeginAction) Or (strppid = "" And BeginAction = "") Then
+                    If (strbegbates = strbegattach And strendbates = strendattach) Or (strbegattach = "" And strendattach = "") Then
                         Dim strnewitem_p As String = ""
                         Dim strnewitem_c As String = ""
                         For x = 0 To arrx1.GetUpperBound(0)
@@ -911,7 +911,7 @@ Public Class Form1
                         End With
 
                         str21 = ""
-                    ElseIf (str2 = strppid And strattid < BeginAction) Then
+                    ElseIf (strbegbates = strbegattach And strendbates < strendattach) Then
                         myend = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                         strparent = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
 
@@ -987,7 +987,7 @@ Public Class Form1
                     ' A child begins after its family's Begin Attachment and ends within the
                     ' family range. Its P column takes strparent, the Begin Bates of the most
                     ' recent parent row. For ABC003-ABC005 in family ABC001-ABC005, P is "ABC001".
-                    If (str2 > strppid And strattid <= BeginAction) Then
+                    If (strbegbates > strbegattach And strendbates <= strendattach) Then
                         Dim strnewitem_p As String = strparent
                         Dim strnewitem_c As String = ""
 
@@ -1094,12 +1094,12 @@ Public Class Form1
                 str21 = ""
 
                 For c = 1 To UBound(the_array1, 1)
-                    str2 = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
-                    strattid = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
-                    strppid = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
-                    BeginAction = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
+                    strbegbates = Replace(the_array1(c, CInt(BeginRange)), startdelim, "")
+                    strendbates = Replace(the_array1(c, CInt(EndRange)), startdelim, "")
+                    strbegattach = Replace(the_array1(c, CInt(BeginAttach)), startdelim, "")
+                    strendattach = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                     ' Standalone rows get an empty F0 column.
-                    If (str2 = strppid And strattid = BeginAction) Or (strppid = "" And BeginAction = "") Then
+                    If (strbegbates = strbegattach And strendbates = strendattach) Or (strbegattach = "" And strendattach = "") Then
                         Dim nn, nn1 As String
 
                         For x = 0 To arrx1.GetUpperBound(0)
@@ -1143,7 +1143,7 @@ Public Class Form1
                         str21 = ""
                     End If
                     'Inserts Parent field
-                    If (str2 = strppid And strattid < BeginAction) Then
+                    If (strbegbates = strbegattach And strendbates < strendattach) Then
                         ' In Parent mode the F0 column gets the value from the column tagged
                         ' ParentId. parentnum keeps that value, so the child rows that follow
                         ' reuse the last parent's id.
@@ -1190,7 +1190,7 @@ Public Class Form1
                     End If
 
 
-                    If (str2 > strppid And strattid <= BeginAction) Then
+                    If (strbegbates > strbegattach And strendbates <= strendattach) Then
                         Dim nn As String = ""
                         Dim nn1 As String = ""
 
