@@ -215,7 +215,6 @@ Public Class Form1
 
 		Dim item As ListViewItem
 		Dim ff As String = ""
-		Dim col As Integer
 
 		With ListView1
 
@@ -287,15 +286,7 @@ Public Class Form1
 			item = ListView1.FocusedItem
 			col = item.Index
 
-			Dim i As Integer = ListView1.Items.IndexOf(item)
-			Dim strname As String
-			If i < 0 Then
-				strname = ""
-			Else
-				strname = ""
-			End If
-
-			Dim sAns As String = InputBox("Enter the data to insert", "Insert", strname)
+			Dim sAns As String = InputBox("Enter the data to insert", "Insert", "")
 			Dim xitem As ListViewItem
 			xitem = New ListViewItem(sAns)
 			' The "P" coord marks a generated column that holds the parent's Begin Bates.
@@ -403,15 +394,7 @@ Public Class Form1
 			item = ListView1.FocusedItem
 			col = item.Index
 
-			Dim i As Integer = ListView1.Items.IndexOf(item)
-			Dim strname5 As String
-			If i < 0 Then
-				strname5 = ""
-			Else
-				strname5 = ""
-			End If
-
-			Dim sAns As String = InputBox("Enter the data to insert", "Insert", strname5)
+			Dim sAns As String = InputBox("Enter the data to insert", "Insert", "")
 			Dim yitem As ListViewItem
 			yitem = New ListViewItem(sAns)
 			yitem.SubItems.Add(New ListViewItem.ListViewSubItem(yitem, "C"))
@@ -463,15 +446,7 @@ Public Class Form1
 			item = ListView1.FocusedItem
 			col = item.Index
 
-			Dim i As Integer = ListView1.Items.IndexOf(item)
-			Dim strname1 As String
-			If i < 0 Then
-				strname1 = ""
-			Else
-				strname1 = ""
-			End If
-
-			Dim sAns As String = InputBox("Enter the data to insert", "Insert", strname1)
+			Dim sAns As String = InputBox("Enter the data to insert", "Insert", "")
 			Dim zitem As ListViewItem
 			zitem = New ListViewItem(sAns)
 			zitem.SubItems.Add(New ListViewItem.ListViewSubItem(zitem, "F" & counter2))
@@ -716,7 +691,6 @@ Public Class Form1
 		Dim i As Long
 		Dim field, coord, subpart As String, mystring() As String
 		Dim item As ListViewItem
-		Dim col As ListViewItem.ListViewSubItem
 		maxtcell = ListView1.Items.Count - 1
 
 		ReDim mystring(maxtcell)
@@ -743,12 +717,11 @@ Public Class Form1
 	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 		Dim instfile As String = cbofile.Text
 		Dim prefix As String
-		Dim t As Integer
 		Dim myend As String
 		Dim substr, ms As String
 		Dim mystream As StreamWriter
 		Dim ll As String
-		Dim l As Long, ul As Long
+		Dim ul As Long
 		Dim temp As Integer
 		Dim itemstr As String
 
@@ -768,7 +741,7 @@ Public Class Form1
 
 		Dim strbegattach, strbegbates, str21, strendbates, BeginRange, EndRange, BeginAttach, EndAttach, strendattach As String
 		Dim strparent, parentnum As String
-		Dim c, col1, col2, c1, c2, x As Long, arrx1()
+		Dim c, col1, col2, c1, x As Long, arrx1()
 
         Try
             ul = UBound(the_array1, 1) - 1
@@ -917,7 +890,7 @@ Public Class Form1
 
                         Dim nn As String = ""
 
-                        Dim start, myend2, counter_tr, myend3 As Integer
+                        Dim start, counter_tr As Integer
                         Dim strreplace As String
                         Dim ta As String = ""
                         Dim nn1 As String
@@ -1100,7 +1073,7 @@ Public Class Form1
                     strendattach = Replace(the_array1(c, CInt(EndAttach)), startdelim, "")
                     ' Standalone rows get an empty F0 column.
                     If (strbegbates = strbegattach And strendbates = strendattach) Or (strbegattach = "" And strendattach = "") Then
-                        Dim nn, nn1 As String
+                        Dim nn1 As String
 
                         For x = 0 To arrx1.GetUpperBound(0)
                             itemstr = arrx1(x)
@@ -1259,7 +1232,7 @@ Public Class Form1
         MessageBox.Show("The file '" + e.Name + "' has been created" + vbCr + vbLf)
     End Sub
 	Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-		Dim at, T As Long
+		Dim at As Long
 		Dim ic As Integer
 		Dim temp As New Font("Microsoft Sans Serif", 9.0!, FontStyle.Bold)
 
@@ -1277,10 +1250,7 @@ Public Class Form1
 
 		'Move the selected item down one row
 		at = item.Index
-		Dim ff As String
-		ff = item.Text
 		Dim coord As String
-		Dim hh As String
 		coord = item.SubItems(1).Text
 
 		' Only generated items move. Original columns keep their place. Since Button1 writes
@@ -1288,11 +1258,8 @@ Public Class Form1
 		If coord = "P" Or coord = "C" Or coord = "F0" Or coord = "F1" Then
 			If item.Selected Then
 
-				Dim t1 As Integer
-
 				If item.Index <> ListView1.Items.Count - 1 Then
-					T = at
-					ic = T + 1
+					ic = at + 1
 
 					' Swap items
 					ListView1.BeginUpdate()
@@ -1431,7 +1398,7 @@ Public Class Form1
 	End Sub
 
 	Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-		Dim at, T As Long
+		Dim at As Long
 		Dim ic As Integer
 		Dim temp As New Font("Microsoft Sans Serif", 9.0!, FontStyle.Bold)
 
@@ -1449,20 +1416,14 @@ Public Class Form1
 
 		'Move the selected item up one row
 		at = item.Index
-		Dim ff As String
-		ff = item.Text
 		Dim coord As String
-		Dim hh As String
 		coord = item.SubItems(1).Text
 
 		If coord = "P" Or coord = "C" Or coord = "F0" Or coord = "F1" Then
 			If item.Selected Then
 
-				Dim t1 As Integer
-
 				If item.Index <> 0 Then
-					T = at
-					ic = T - 1
+					ic = at - 1
 
 					' Swap items
 					ListView1.BeginUpdate()
